@@ -76,6 +76,12 @@ Public Class Form1
     Public Sub ParseAndShowCommandGifs(ByRef command As SlashCommand)
 
         If command.type <> "embed" Then Exit Sub
+        ' Clear() alone leaves the old pictures and their images undisposed.
+        For i = FlowGifPanel.Controls.Count - 1 To 0 Step -1
+            Dim old As PictureBox = FlowGifPanel.Controls(i)
+            old.Image.Dispose()
+            old.Dispose()
+        Next
         FlowGifPanel.Controls.Clear()
 
         If ms IsNot Nothing Then
