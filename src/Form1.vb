@@ -30,15 +30,15 @@ Public Class Form1
         For Each command In JsonCommands
             Dim slashCommand = JsonConvert.DeserializeObject(Of SlashCommand)(command.Value.ToString())
             If slashCommand.name <> "test" Then
-                Dim d As New TreeNode()
-                d.Name = slashCommand.name
-                d.Text = slashCommand.name + ", " + slashCommand.data.Length.ToString
+                Dim node As New TreeNode()
+                node.Name = slashCommand.name
+                node.Text = slashCommand.name + ", " + slashCommand.data.Length.ToString
 
                 If slashCommand.type = "embed" Then
                     EmbedCommands += 1
                     TotalGifs += slashCommand.data.Length
                 Else
-                    d.ForeColor = Color.DarkGray
+                    node.ForeColor = Color.DarkGray
                     ' Only these four names count as music. Other non-embed commands are only
                     ' greyed.
                     If slashCommand.name = "explore_galaxies" Or slashCommand.name = "shifting_dreams" Or slashCommand.name = "rainy_mood" Or slashCommand.name = "tassoni" Then
@@ -49,7 +49,7 @@ Public Class Form1
                 ' Keep these two adds together, since the click handler relies on the list and the
                 ' tree staying in step.
                 SlashCommands.Add(slashCommand)
-                TreeCommands.Nodes.Add(d)
+                TreeCommands.Nodes.Add(node)
             End If
         Next
         LblEmbeds.Text = "Embed commands: " + EmbedCommands.ToString + "     Gifs   : " + TotalGifs.ToString
@@ -130,20 +130,20 @@ Public Class Form1
             point.X = column * 100
             point.Y = row * 100
 
-            Dim b1 As New PictureBox
-            b1.Location = point
-            b1.Height = 100
-            b1.Width = 100
-            b1.SizeMode = PictureBoxSizeMode.StretchImage
-            b1.Image = image
+            Dim gifBox As New PictureBox
+            gifBox.Location = point
+            gifBox.Height = 100
+            gifBox.Width = 100
+            gifBox.SizeMode = PictureBoxSizeMode.StretchImage
+            gifBox.Image = image
             ' Text carries name, address and grid index separated by "|". pbClick reads them back
             ' by position, so none of them may contain "|".
-            b1.Text = command.name + "|" + gif + "|" + (10 * row + column).ToString
-            With b1
+            gifBox.Text = command.name + "|" + gif + "|" + (10 * row + column).ToString
+            With gifBox
                 AddHandler .Click, AddressOf pbClick
             End With
 
-            FlowGifPanel.Controls.Add(b1)
+            FlowGifPanel.Controls.Add(gifBox)
 
             ' Ten images go in each row, so the eleventh starts row 1 at column 0.
             If column >= 9 Then
@@ -158,17 +158,17 @@ Public Class Form1
     End Sub
 
     Private Sub pbClick(sender As Object, e As EventArgs)
-        Dim opb As PictureBox = sender
-        Dim str = opb.Text.Split("|"c)
+        Dim gifBox As PictureBox = sender
+        Dim parts = gifBox.Text.Split("|"c)
 
         Dim fm As New Form
-        fm.Text = str(0) + " " + str(2)
+        fm.Text = parts(0) + " " + parts(2)
         fm.Height = 70
         fm.Width = 400
         fm.Icon = My.Resources.favicon
 
         Dim tb As New TextBox
-        tb.Text = str(1)
+        tb.Text = parts(1)
         tb.Location = New Point() With {.X = 10, .Y = 10}
         tb.Width = 362
         tb.Multiline = True
