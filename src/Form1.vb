@@ -21,9 +21,7 @@ Public Class Form1
         Dim json As String
 
         json = My.Computer.FileSystem.ReadAllText("commands.json")
-        Dim JsonObject As Object = JsonConvert.DeserializeObject(json)
-
-        JsonCommands = JsonObject
+        JsonCommands = JsonConvert.DeserializeObject(json)
 
         LblEmbeds.Text = 0
         LblVideos.Text = 0
@@ -113,13 +111,10 @@ Public Class Form1
         End If
         Me.Width += FlowGifPanel.Width
         For Each gif In command.data
-            Dim b As Boolean = False
-
             Try
                 bytes = wc.DownloadData(gif)
                 ms = New System.IO.MemoryStream(bytes)
                 image = System.Drawing.Image.FromStream(ms)
-                b = True
             Catch ex As Exception
                 ' A failed download or an unreadable image shows the placeholder, and the loop
                 ' goes on.
